@@ -2,7 +2,7 @@ Imports System.Configuration.Install
 Imports System.Xml
 Imports System.IO
 Public Class Installer1
-    Dim VersaKey As String = "<ENCRYPTION_KEY>"
+    Friend Const VersaKey As String = "<ENCRYPTION_KEY>"
     Public Sub New()
         MyBase.New()
 

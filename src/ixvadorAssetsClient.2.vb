@@ -6,9 +6,9 @@ Imports System.Net.NetworkInformation
 Imports System.Web
 Imports System.Web.Services.Protocols
 Imports Microsoft.Win32
-Imports norleVan.ixvadorAssetsWebService
+Imports norleVan.versaAssetsWebService
 
-Partial Public Class ixvadorAssetsClient
+Partial Public Class versaAssetsClient
     Inherits System.Windows.Forms.Form
 
     Public Sub SavePrinter(ClientID As Integer, rk As RegistryKey, computer As String)

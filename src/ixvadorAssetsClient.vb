@@ -10,33 +10,13 @@ Imports Microsoft.Win32
 Imports System.Management
 Imports System.Diagnostics
 Imports System.ServiceProcess
-Imports norleVan.ixvadorAssetsWebService
+Imports norleVan.versaAssetsWebService
 
-Partial Public Class ixvadorAssetsClient
+Partial Public Class versaAssetsClient
     Inherits System.Windows.Forms.Form
 
-    Private bios As BiosDetails
     Private pageFile As PageFileDetails
-    Private os As OperatingSystemDetails
     Private sys As SystemDetails
-
-    Private webService As AssetsWebService
-
-    Private strLogFile As String
-    ''' <summary>
-    ''' Audit level 0 sends agent scans with no details. Levels 2 and 3 add the hardware listing.
-    ''' </summary>
-    Private intAuditLogRecording As Integer
-
-    'Added 06.12.2018 to catch verbose output to the log file
-    Private blnVerboseLogging As Boolean
-    Private Domain As String
-
-    ''' <summary>
-    ''' This holds HTML fragments joined with "&lt;br /&gt;". It accumulates across scans and is
-    ''' sent with SaveAgentScans.
-    ''' </summary>
-    Private logDetails As String
 
 #Region "Sub Main"
 

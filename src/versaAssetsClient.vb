@@ -99,13 +99,13 @@ Partial Public Class versaAssetsClient
         WriteToLogFile(strLogFile, Now & " >> Total Failed to Connect: " & vbTab & TotalFailedConnect.ToString)
 
         If RunSilently = True Then
-            UpdateNotifyText(Product, Product & " scan complete!" & vbCrLf & "Total scan duration: " & strTime & vbCrLf, ToolTipIcon.Info)
+            UpdateNotifyText(VersionInfo.Product, VersionInfo.Product & " scan complete!" & vbCrLf & "Total scan duration: " & strTime & vbCrLf, ToolTipIcon.Info)
 
             Application.Exit()
 
         End If
 
-        WriteToLogFile(strLogFile, Now & " >> " & Product & " has finished scanning.")
+        WriteToLogFile(strLogFile, Now & " >> " & VersionInfo.Product & " has finished scanning.")
 
         UpdateLogText(vbCrLf & vbCrLf)
         ' Sets the abort flag first. The worker thread is aborted only if it is still in the
@@ -113,6 +113,18 @@ Partial Public Class versaAssetsClient
         blnAbortThread = True
         If Me._objThread.ThreadState = System.Threading.ThreadState.Running Then Me._objThread.Abort()
 
+    End Sub
+
+    ''' <summary>
+    ''' Handles eventThreadComplete, which the worker thread raises: ThreadComplete runs on the
+    ''' form's own thread.
+    ''' </summary>
+    Private Sub OnThreadComplete()
+        If Me.InvokeRequired Then
+            Me.Invoke(New ThreadCompleteDelegate(AddressOf ThreadComplete))
+        Else
+            ThreadComplete()
+        End If
     End Sub
 
     Private Sub versaAssetsClientForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -271,7 +283,7 @@ Partial Public Class versaAssetsClient
             Me.Visible = False
             Me.ShowInTaskbar = False
 
-            UpdateNotifyText(Product, Product & " scanning in progress...", ToolTipIcon.Info)
+            UpdateNotifyText(VersionInfo.Product, VersionInfo.Product & " scanning in progress...", ToolTipIcon.Info)
 
             Me.ProgressBar1.Value = 0
             Me.ProgressBar1.Visible = True
@@ -311,13 +323,13 @@ Partial Public Class versaAssetsClient
     Private Sub StartScan()
 
         If CreateLogFile(strLogFile, intMaxLogFileSize) Then
-            WriteToLogFile(strLogFile, Now & " >> ---- " & Product & " Version " & Version & " Starting ----")
+            WriteToLogFile(strLogFile, Now & " >> ---- " & VersionInfo.Product & " Version " & VersionInfo.Version & " Starting ----")
         Else
             WriteToEventLog("Error trying to create log file '" & strLogFile & "'", "VB.NET Application", EventLogEntryType.Information, "Application")
         End If
 
-        Me.txtEventLog.Text = "  " & Product & " Started in '" & strScanMode & "' mode." & vbCrLf & vbCrLf
-        WriteToLogFile(strLogFile, Now & " >> " & Product & " has started.")
+        Me.txtEventLog.Text = "  " & VersionInfo.Product & " Started in '" & strScanMode & "' mode." & vbCrLf & vbCrLf
+        WriteToLogFile(strLogFile, Now & " >> " & VersionInfo.Product & " has started.")
 
         ' -1 means no asset ID yet. It is also the value sent with a failure report when the error
         ' happens before GetAssetID.
