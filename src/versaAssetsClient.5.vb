@@ -262,6 +262,12 @@ Partial Public Class versaAssetsClient
     End Sub
 
     Private Sub UpdateLogText(Message As String)
+        ' The scan thread's messages are handed to the form's own thread, which alone may touch
+        ' the text box.
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of String)(AddressOf UpdateLogText), Message)
+            Return
+        End If
         ' Messages are dropped once an abort is flagged. Each is prefixed with two spaces and gets
         ' no line break, so callers supply their own.
         If Not blnAbortThread Then

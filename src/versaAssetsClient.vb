@@ -279,12 +279,14 @@ Partial Public Class versaAssetsClient
             ' click stop the scan instead of starting another.
             Me.btnStart.Text = "Cancel"
 
+            ' A hidden form has no taskbar button, so ShowInTaskbar is left as it is: changing it
+            ' here recreates the window, and Mono then raises Load a second time.
             Me.WindowState = FormWindowState.Minimized
             Me.Visible = False
-            Me.ShowInTaskbar = False
 
             UpdateNotifyText(VersionInfo.Product, VersionInfo.Product & " scanning in progress...", ToolTipIcon.Info)
 
+            datScanStart = Now
             Me.ProgressBar1.Value = 0
             Me.ProgressBar1.Visible = True
             'start thread
@@ -328,7 +330,7 @@ Partial Public Class versaAssetsClient
             WriteToEventLog("Error trying to create log file '" & strLogFile & "'", "VB.NET Application", EventLogEntryType.Information, "Application")
         End If
 
-        Me.txtEventLog.Text = "  " & VersionInfo.Product & " Started in '" & strScanMode & "' mode." & vbCrLf & vbCrLf
+        Me.Invoke(Sub() Me.txtEventLog.Text = "  " & VersionInfo.Product & " Started in '" & strScanMode & "' mode." & vbCrLf & vbCrLf)
         WriteToLogFile(strLogFile, Now & " >> " & VersionInfo.Product & " has started.")
 
         ' -1 means no asset ID yet. It is also the value sent with a failure report when the error

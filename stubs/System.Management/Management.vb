@@ -6,7 +6,7 @@
 '     <namespace name="root\cimv2">
 '       <instance class="Win32_BIOS">
 '         <property name="SerialNumber" type="string" value="X1" />   (no value: reads as Nothing)
-'         <property name="chassisTypes" type="uint16[]"><item>3</item></property>
+'         <property name="chassisTypes" type="uint16[]"><item>3</item></property>  (no item: Nothing)
 '
 ' Get evaluates "SELECT * FROM Class [WHERE ...]" with =, <>, AND, OR and parentheses.
 Imports System.IO
@@ -279,6 +279,7 @@ Namespace System.Management
         Public Function ReadValue(p As XElement) As Object
             Dim type As String = p.@type
             If type.EndsWith("[]") Then
+                If Not p.HasElements Then Return Nothing
                 Dim items As List(Of Object) = p.Elements("item").Select(Function(i) Convert(type.TrimEnd("["c, "]"c), i.Value)).ToList()
                 Dim result As Array = Array.CreateInstance(ClrType(type.TrimEnd("["c, "]"c)), items.Count)
                 For i As Integer = 0 To items.Count - 1
