@@ -230,8 +230,9 @@ Partial Public Class versaAssetsClient
     ''' </summary>
     Private Sub versaAssetsClientForm_Resize(sender As Object, e As EventArgs)
         If Me.WindowState = FormWindowState.Minimized Then
+            ' The hidden form has no taskbar button. ShowInTaskbar stays as it is: changing it
+            ' recreates the window, and Mono then raises Load again.
             Me.Visible = False
-            Me.ShowInTaskbar = False
             Dim status As String = String.Empty
             If btnStart.Text = "Cancel" Then
                 status = VersionInfo.Product & " scanning in progress..."
