@@ -483,6 +483,9 @@ Partial Public Class versaAssetsClient
 
                 Next
 
+                ' The domain's network printers, once for all the computers.
+                ScanNetworkPrinters()
+
                 'update Software Product License
                 '-----------------------------------------------------------------------------------
                 Try

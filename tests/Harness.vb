@@ -80,6 +80,16 @@ Public Module Harness
         Return folder
     End Function
 
+    ''' <summary>Adds another computer, OTHER-PC (also 127.0.0.2), to a repository.</summary>
+    Public Sub AddOtherComputer(repositoryFolder As String)
+        Dim computer As XElement = XElement.Load(Path.Combine(Root, "stubs", "wmi", "localhost.xml"))
+        computer.SetAttributeValue("names", "OTHER-PC, 127.0.0.2")
+        SetProperty(Instance(computer, "Win32_BIOS"), "SerialNumber", "SN-OTHER-0002")
+        SetProperty(Instance(computer, "Win32_OperatingSystem"), "CSName", "OTHER-PC")
+        SetProperty(Instance(computer, "Win32_Product"), "InstallLocation", "C:\Program Files\Sample Office")
+        computer.Save(Path.Combine(repositoryFolder, "other.xml"))
+    End Sub
+
     ''' <summary>An instance of a class in the sample's root\cimv2 (or the namespace given).</summary>
     Public Function Instance(computer As XElement, className As String, Optional ns As String = "root\cimv2") As XElement
         Return computer.Elements("namespace").First(Function(n) n.@name = ns).Elements("instance").First(Function(i) i.@class = className)
@@ -136,7 +146,7 @@ Public Class ProgramCopy
 
     Public ReadOnly Folder As String = NewFolder()
     Public ReadOnly LogFolder As String = Path.Combine(Folder, "logs")
-    Public ReadOnly Environment As New Dictionary(Of String, String) From {{"MONO_IOMAP", "all"}, {"MONO_REGISTRY_PATH", RegistryFolder}}
+    Public ReadOnly Environment As New Dictionary(Of String, String) From {{"MONO_IOMAP", "all"}, {"MONO_REGISTRY_PATH", RegistryFolder}, {"PATH", Path.Combine(Root, "stubs", "bin") & ":" & System.Environment.GetEnvironmentVariable("PATH")}}
 
     ''' <summary>Settings as Key=value; CodeBase 0, the log folder and an admin name unless given.</summary>
     Public Sub New(service As Service, ParamArray settings() As String)
@@ -216,8 +226,8 @@ Public Class InsideProgram
         GetType(versaAssetsClient).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Form(), value)
     End Sub
 
-    Public Function Run(method As String) As Object
-        Return GetType(versaAssetsClient).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form(), Nothing)
+    Public Function Run(method As String, ParamArray arguments() As Object) As Object
+        Return GetType(versaAssetsClient).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form(), arguments)
     End Function
 
     ''' <summary>Clicks a menu item and returns the text of the dialog that it opens, closing it.</summary>
