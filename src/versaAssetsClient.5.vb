@@ -266,7 +266,10 @@ Partial Public Class versaAssetsClient
         ' The scan thread's messages are handed to the form's own thread, which alone may touch
         ' the text box.
         If Me.InvokeRequired Then
-            Me.Invoke(New Action(Of String)(AddressOf UpdateLogText), Message)
+            ' A cancelled scan ends at its next message. Aborted while it waits on the service, it
+            ' would only see the WebException that Mono makes of the abort, which the scan catches.
+            If blnAbortThread Then Threading.Thread.CurrentThread.Abort()
+            Me.BeginInvoke(New Action(Of String)(AddressOf UpdateLogText), Message)
             Return
         End If
         ' Messages are dropped once an abort is flagged. Each is prefixed with two spaces and gets

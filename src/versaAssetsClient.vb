@@ -241,7 +241,9 @@ Partial Public Class versaAssetsClient
 
             Else
 
-                If RunSilently = False Then
+                ' The /S switch is read here too: CheckCommandParamters, which sets RunSilently, has
+                ' not run.
+                If Not GetCommandLineArgs().Any(Function(arg) Trim(LCase(arg)) = "s") Then
                     MessageBox.Show("An error with the configuration has occured. Please check event log for more information.", "norleVan - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Else
                     Application.Exit()
@@ -313,6 +315,8 @@ Partial Public Class versaAssetsClient
             'start thread
             _objThread = New Thread(New ThreadStart(AddressOf StartScan))
             _objThread.Start()
+            ' Registered once, however many scans are started, so that each completes once.
+            RemoveHandler eventThreadComplete, AddressOf OnThreadComplete
             AddHandler eventThreadComplete, AddressOf OnThreadComplete
         Else
             UpdateLogText(vbCrLf & vbCrLf & " Scan cancelled by user!" & vbCrLf)
@@ -330,7 +334,7 @@ Partial Public Class versaAssetsClient
             WriteToEventLog("Error trying to create log file '" & strLogFile & "'", "VB.NET Application", EventLogEntryType.Information, "Application")
         End If
 
-        Me.Invoke(Sub() Me.txtEventLog.Text = "  " & VersionInfo.Product & " Started in '" & strScanMode & "' mode." & vbCrLf & vbCrLf)
+        Me.BeginInvoke(Sub() Me.txtEventLog.Text = "  " & VersionInfo.Product & " Started in '" & strScanMode & "' mode." & vbCrLf & vbCrLf)
         WriteToLogFile(strLogFile, Now & " >> " & VersionInfo.Product & " has started.")
 
         ' -1 means no asset ID yet. It is also the value sent with a failure report when the error
@@ -502,6 +506,7 @@ Partial Public Class versaAssetsClient
 
             UpdateLogText("    >> Scanning stopped - Unhandled critical error. " & vbCrLf & "Source: " & ex.Source & " Error: " & ex.Message)
             WriteToLogFile(strLogFile, Now & " >> Scanning stopped - Unhandled critical error. Source: " & ex.Source & " - Stack Trace: " & ex.StackTrace & " Error Message: " & ex.Message)
+            If Not TypeOf ex Is ThreadAbortException Then SendNotificationEmail("Scanning stopped - Unhandled critical error. Source: " & ex.Source & " Error: " & ex.Message)
         End Try
         ' Raised after a normal finish and after a critical error alike.
         RaiseEvent eventThreadComplete()

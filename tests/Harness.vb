@@ -105,11 +105,13 @@ End Module
 Public Class Service
     Implements IDisposable
 
-    Public ReadOnly Url As String = "http://localhost:" & FreePort() & "/AssetsWebService.asmx"
+    Public ReadOnly Url As String
     Public ReadOnly DataFile As String = Path.Combine(NewFolder(), "records.xml")
     Private ReadOnly process As Process
 
+    ''' <summary>Settings as Key=value; the address is a free port's unless Url= is given.</summary>
     Public Sub New(ParamArray settings() As String)
+        Url = If(settings.FirstOrDefault(Function(s) s.StartsWith("Url="))?.Substring(4), "http://localhost:" & FreePort() & "/AssetsWebService.asmx")
         Dim exe As String = Path.Combine(Root, "stubs", "AssetsWebService", "bin", New DirectoryInfo(ProgramFolder).Parent.Name, "net48", "AssetsWebService.exe")
         process = Diagnostics.Process.Start(New ProcessStartInfo("mono", """" & exe & """ Url=" & Url & " DataFile=" & DataFile & " " & String.Join(" ", settings)) With {.UseShellExecute = False})
         Dim until As Date = Now.AddSeconds(30)
@@ -228,6 +230,36 @@ Public Class InsideProgram
 
     Public Function Run(method As String, ParamArray arguments() As Object) As Object
         Return GetType(versaAssetsClient).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form(), arguments)
+    End Function
+
+    ''' <summary>Shows the form and runs its message loop on a thread of its own, as the program's start does.</summary>
+    Public Sub Show()
+        Dim shown As New Threading.ManualResetEvent(False)
+        Dim messageLoop As New Threading.Thread(Sub()
+                                                    AddHandler Form().Shown, Sub() shown.Set()
+                                                    Application.Run(Form())
+                                                End Sub) With {.IsBackground = True}
+        messageLoop.Start()
+        Assert.True(shown.WaitOne(30000), "the form was not shown")
+    End Sub
+
+    ''' <summary>
+    ''' On the form's thread: follows a dotted path of the form's members ("btnStart.Text") and calls
+    ''' the last one with the arguments, or reads it when it is a property or field.
+    ''' </summary>
+    Public Function OnFormThread(memberPath As String, ParamArray arguments() As Object) As Object
+        Return Form().Invoke(New Func(Of Object)(
+            Function()
+                Dim target As Object = Form()
+                Dim names() As String = memberPath.Split("."c)
+                Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                For Each name As String In names.Take(names.Length - 1)
+                    target = target.GetType().GetProperty(name, flags).GetValue(target)
+                Next
+                Dim method As Reflection.MethodInfo = target.GetType().GetMethods(flags).FirstOrDefault(Function(m) m.Name = names.Last() AndAlso m.GetParameters().Length = arguments.Length)
+                If method IsNot Nothing Then Return method.Invoke(target, arguments)
+                Return target.GetType().GetProperty(names.Last(), flags).GetValue(target)
+            End Function))
     End Function
 
     ''' <summary>Clicks a menu item and returns the text of the dialog that it opens, closing it.</summary>
