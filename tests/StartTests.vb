@@ -13,8 +13,8 @@ Public Class StartTests
         Dim copy As New ProgramCopy(Nothing, "CodeBase=-1", "LogFilePath=", "AdminUserName=")
         Try
             copy.Start()
-            Keys("search --sync --name ""norleVan - Configuration""")
-            Threading.Thread.Sleep(1500)
+            Keys("search --sync --onlyvisible --name ""norleVan - Configuration"" windowfocus --sync")
+            Threading.Thread.Sleep(1000)
             ' Fields in order: LogFileName, LogFilePath, ... AdminUserName (8th), AdminPassword, DomainName.
             Keys("key Tab")
             Keys("type " & copy.LogFolder)
@@ -25,8 +25,8 @@ Public Class StartTests
             Keys("key Tab")
             Keys("type CORP")
             Keys("key Return")
-            Threading.Thread.Sleep(1500)
-            Keys("key Return")
+            ' The restart message, titled with the product's name.
+            Keys("search --sync --onlyvisible --name ""^norleVan$"" windowfocus --sync key Return")
             Dim until As Date = Now.AddSeconds(20)
             While copy.Setting("CodeBase") <> "0" AndAlso Now < until
                 Threading.Thread.Sleep(200)
