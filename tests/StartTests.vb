@@ -5,7 +5,8 @@ Public Class StartTests
 
     ''' <summary>Types into the focused window of the display, as a user does.</summary>
     Private Shared Sub Keys(ParamArray arguments() As String)
-        Process.Start("xdotool", String.Join(" ", arguments)).WaitForExit()
+        Dim xdotool As Process = Process.Start("xdotool", String.Join(" ", arguments))
+        If Not xdotool.WaitForExit(30000) Then xdotool.Kill()
     End Sub
 
     <Fact>
