@@ -35,6 +35,7 @@ Public Class ScanTests
             Dim copy As New ProgramCopy(service, "IncludeWindowsUpdate=0")
             Dim repositoryFolder As String = Repository(
                 Sub(computer)
+                    SetProperty(Instance(computer, "Win32_BIOS"), "SerialNumber", "To Be Filled By O.E.M.")
                     Dim product As XElement = Instance(computer, "Win32_Product")
                     Dim update As New XElement(product)
                     SetProperty(update, "Name", "Update for Sample Office Suite (KB2)")
@@ -63,6 +64,8 @@ Public Class ScanTests
             Assert.Equal(products, service.Records("SoftwareProduct").Select(Function(r) r.@ProductName))
             Assert.Equal(4, service.Records("AgentSoftwareScan").Count)
             Assert.Equal("Not Installed", service.Records("AntiVirus").Single(Function(r) r.@SeqNum = "1").@DisplayName)
+            ' The placeholder serial number gave way to the computer's name, which found the asset again.
+            Assert.Equal(Environment.MachineName, service.Records("HardwareAsset").Single().@SerialNumber)
 
             ' With updates included they are saved as well.
             Dim withUpdates As New ProgramCopy(service, "IncludeWindowsUpdate=1")
