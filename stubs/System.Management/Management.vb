@@ -42,16 +42,15 @@ Namespace System.Management
     ''' connection.
     ''' </summary>
     Public Class ManagementScope
-        Public Property Options As ConnectionOptions
         Friend ReadOnly Computer As String
         Friend ReadOnly NamespacePath As String
 
         Public Sub New(path As String)
-            Me.New(path, New ConnectionOptions)
+            Me.New(path, Nothing)
         End Sub
 
+        ''' <summary>The options are not checked: a computer's file stands for a granted connection.</summary>
         Public Sub New(path As String, options As ConnectionOptions)
-            Me.Options = options
             Dim m As Match = Regex.Match(path, "^\\\\([^\\]+)\\(.+)$")
             If m.Success Then
                 Computer = m.Groups(1).Value
@@ -69,11 +68,9 @@ Namespace System.Management
     End Class
 
     Public Class PropertyData
-        Public ReadOnly Property Name As String
         Public ReadOnly Property Value As Object
 
-        Friend Sub New(name As String, value As Object)
-            Me.Name = name
+        Friend Sub New(value As Object)
             Me.Value = value
         End Sub
     End Class
@@ -101,7 +98,7 @@ Namespace System.Management
 
         Friend Sub New(instance As XElement)
             For Each p As XElement In instance.Elements("property")
-                values(p.@name) = New PropertyData(p.@name, Repository.ReadValue(p))
+                values(p.@name) = New PropertyData(Repository.ReadValue(p))
             Next
         End Sub
 
