@@ -230,8 +230,8 @@ Partial Public Class versaAssetsClient
     ''' </summary>
     Private Sub versaAssetsClientForm_Resize(sender As Object, e As EventArgs)
         If Me.WindowState = FormWindowState.Minimized Then
-            ' The hidden form has no taskbar button. ShowInTaskbar stays as it is: changing it
-            ' recreates the window, and Mono then raises Load again.
+            ' ShowInTaskbar stays as it is: a silent start lands here as its scan thread starts,
+            ' and changing it recreates the window, whose handle that thread then cannot reach.
             Me.Visible = False
             Dim status As String = String.Empty
             If btnStart.Text = "Cancel" Then

@@ -26,7 +26,7 @@ Partial Public Class versaAssetsClient
         UseNetView = Val(settings("UseNetView")) <> 0
         blnVerboseLogging = Val(settings("VerboseLogging")) <> 0
         AdminUsername = settings("AdminUserName")
-        Password = EncryptionHelper.Decrypt(settings("AdminPassword"), Installer1.VersaKey)
+        If Not String.IsNullOrEmpty(settings("AdminPassword")) Then Password = EncryptionHelper.Decrypt(settings("AdminPassword"), Installer1.VersaKey)
         Domain = settings("DomainName")
         strSupportedTLSProtocol = settings("SupportedTLSProtocol")
         IPRangeStart = settings("IPRangeStart")

@@ -117,11 +117,12 @@ Partial Public Class versaAssetsClient
 
     ''' <summary>
     ''' Handles eventThreadComplete, which the worker thread raises: ThreadComplete runs on the
-    ''' form's own thread.
+    ''' form's own thread, and the worker, waiting here and so not Running, ends itself after it.
     ''' </summary>
     Private Sub OnThreadComplete()
         If Me.InvokeRequired Then
             Me.Invoke(New ThreadCompleteDelegate(AddressOf ThreadComplete))
+            If blnAbortThread Then Thread.CurrentThread.Abort()
         Else
             ThreadComplete()
         End If

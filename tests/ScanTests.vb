@@ -1,3 +1,5 @@
+Imports System.Diagnostics
+
 ''' <summary>Job 4, the scan of this computer, and the web service calls that it rests on.</summary>
 Public Class ScanTests
 
@@ -80,8 +82,12 @@ Public Class ScanTests
         Using service As New Service("MaxScansInProgress=0")
             Dim copy As New ProgramCopy(service)
             copy.Environment("WMI_REPOSITORY") = Repository()
-            Dim log As String = copy.RunSilently()
+            Dim run As Process = copy.Start("/S")
+            Assert.True(run.WaitForExit(120000), "the silent scan did not exit")
+            Assert.Equal(0, run.ExitCode)
+            Dim log As String = copy.Log()
             Assert.Contains("Maximum allowed scanning in progress.", log)
+            Assert.Single(log.Split(CChar(vbLf)).Where(Function(line) line.Contains("Total Computers Scanned")))
             Assert.Empty(service.Records("HardwareAsset"))
         End Using
     End Sub
