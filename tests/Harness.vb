@@ -183,10 +183,11 @@ Public Class ProgramCopy
         Return Process.Start(info)
     End Function
 
-    ''' <summary>Runs norleVan.exe /S and returns its log once it has exited.</summary>
+    ''' <summary>Runs norleVan.exe /S and returns its log once it has exited with 0.</summary>
     Public Function RunSilently() As String
         Dim run As Process = Start("/S")
         Assert.True(run.WaitForExit(120000), "the silent scan did not exit")
+        Assert.Equal(0, run.ExitCode)
         Return Log()
     End Function
 

@@ -1,5 +1,3 @@
-Imports System.Diagnostics
-
 ''' <summary>Job 4, the scan of this computer, and the web service calls that it rests on.</summary>
 Public Class ScanTests
 
@@ -82,12 +80,9 @@ Public Class ScanTests
         Using service As New Service("MaxScansInProgress=0")
             Dim copy As New ProgramCopy(service)
             copy.Environment("WMI_REPOSITORY") = Repository()
-            Dim run As Process = copy.Start("/S")
-            Assert.True(run.WaitForExit(120000), "the silent scan did not exit")
-            Assert.Equal(0, run.ExitCode)
-            Dim log As String = copy.Log()
+            Dim log As String = copy.RunSilently()
             Assert.Contains("Maximum allowed scanning in progress.", log)
-            Assert.Single(log.Split(CChar(vbLf)).Where(Function(line) line.Contains("Total Computers Scanned")))
+            Assert.Equal(1, log.Split({"Total Computers Scanned"}, StringSplitOptions.None).Length - 1)
             Assert.Empty(service.Records("HardwareAsset"))
         End Using
     End Sub
