@@ -233,6 +233,11 @@ Public Class InsideProgram
         Return GetType(versaAssetsClient).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form(), arguments)
     End Function
 
+    ''' <summary>Waits up to the given milliseconds for the scan thread to end.</summary>
+    Public Function ScanEnded(milliseconds As Integer) As Boolean
+        Return CType(Field("_objThread"), Threading.Thread).Join(milliseconds)
+    End Function
+
     ''' <summary>Shows the form and runs its message loop on a thread of its own, as the program's start does.</summary>
     Public Sub Show()
         Dim shown As New Threading.ManualResetEvent(False)

@@ -46,6 +46,9 @@ Public Class RunTests
             Dim text As String = CStr(program.OnFormThread("txtEventLog.Text"))
             Assert.Contains("Scan cancelled by user!", text)
             Assert.Contains("Total Computers Scanned:", text)
+            ' The scan goes on to its next message, so the calls that it is making are still answered,
+            ' each saved by the stand-in: the records are counted once it has ended.
+            Assert.True(program.ScanEnded(10000), "the scan went on after Cancel")
             Dim saved As Integer = service.Records("SoftwareProduct").Count
             Threading.Thread.Sleep(3000)
             Assert.Equal(saved, service.Records("SoftwareProduct").Count)
