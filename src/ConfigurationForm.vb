@@ -3,7 +3,7 @@ Imports System.Configuration
 ''' <summary>
 ''' The configuration dialog: a labelled field for each setting, showing its current value. Save
 ''' writes every key into the program's .config file (the password encrypted with the installer's
-''' key) and sets IsConfigSave; Cancel writes nothing.
+''' key), and IsConfigSave tells that it did; Cancel writes nothing.
 ''' </summary>
 Public Class ConfigurationForm
     Inherits System.Windows.Forms.Form
@@ -14,11 +14,9 @@ Public Class ConfigurationForm
     Friend WithEvents btnSave As New Button
     Friend WithEvents btnCancel As New Button
 
-    Private blnConfigSave As Boolean
-
     Public ReadOnly Property IsConfigSave() As Boolean
         Get
-            Return blnConfigSave
+            Return Me.DialogResult = DialogResult.OK
         End Get
     End Property
 
@@ -67,7 +65,6 @@ Public Class ConfigurationForm
             If key = "AdminPassword" Then value = EncryptionHelper.Encrypt(value, Installer1.VersaKey)
             versaAssetsClient.UpdateConfiguration(key, value)
         Next
-        blnConfigSave = True
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
