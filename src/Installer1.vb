@@ -83,7 +83,7 @@ Public Class Installer1
                     End Select
                 End If
             Catch ex As Exception
-                Return
+                Throw
             End Try
         Next
 

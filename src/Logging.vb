@@ -17,6 +17,8 @@ Public Class Logging
 
                     blnReturn = CreateLogFile(strFilename, intMaxFileSize)
 
+                Else
+                    blnReturn = True
                 End If
             Else
 
@@ -24,7 +26,6 @@ Public Class Logging
 
             End If
 
-            blnReturn = True
         Catch ex As Exception
             WriteToEventLog("Error 'Check_LogFile' for " & EventSourceName & vbCrLf & _
                             "Error Message: " & vbCrLf & ex.Message & vbCrLf & _
@@ -66,10 +67,10 @@ Public Class Logging
         Try
             If System.IO.File.Exists(strFilename) = True Then
 
-                Dim TW As New System.IO.StreamWriter(strFilename, True)
-                TW.WriteLine(strLogText)
+                Using TW As New System.IO.StreamWriter(strFilename, True)
+                    TW.WriteLine(strLogText)
 
-                TW.Close()
+                End Using
 
             End If
 

@@ -35,9 +35,8 @@ Partial Public Class versaAssetsClient
                 printersubkeys = printerkey.GetSubKeyNames
             Catch ex As Exception
                 Logging.WriteToLogFile(strLogFile, Now() & " >> SavePrinter - Exception in OpenSubKey. Counter (i) =" & i.ToString() & vbNewLine & "Source: " & ex.Source & vbNewLine & "Message: " & ex.Message)
-                ' Exit For here leaves the outer loop, so every printer after the one whose key
-                ' failed to open is skipped for this scan.
-                Exit For
+                ' Only this printer is skipped; the scan goes on with the next one.
+                Continue For
             End Try
 
             '*** Get the printer port ***
@@ -133,7 +132,9 @@ Partial Public Class versaAssetsClient
                 Catch ex As Exception
 
                 End Try
+                If key IsNot Nothing Then key.Close()
             Next j
+            printerkey.Close()
 
             ' Printers with no name gathered from any subkey are logged and never sent to the
             ' service.
@@ -381,9 +382,10 @@ Partial Public Class versaAssetsClient
                 objDS.Manufacturer = Clean(CStr(i("Manufacturer")))
                 objDS.MediaType = Clean(CStr(i("MediaType")))
                 objDS.Partitions = CInt(i("Partitions"))
-                ' The Decimal round trip throws on a null or non-numeric Size, which ends the scan
-                ' of all remaining disks.
-                objDS.Size = CStr(Decimal.Parse(i("Size").ToString))
+                objDS.Index = CInt(i("Index"))
+                ' A null Size, as of a card reader with no media, is sent as 0. The Decimal round
+                ' trip throws on a non-numeric Size, which ends the scan of all remaining disks.
+                objDS.Size = CStr(Decimal.Parse(If(i("Size"), 0).ToString))
 
                 webService.SaveDisk(AssetID, counter, objDS.PNPDeviceID, objDS.Model, objDS.Description, objDS.DeviceID, objDS.Index, objDS.InterfaceType, objDS.Manufacturer, objDS.MediaType, objDS.Partitions, objDS.Size)
 

@@ -316,11 +316,12 @@ Partial Public Class versaAssetsClient
             Using stdOutput As System.IO.StreamReader = p.StandardOutput
                 output = stdOutput.ReadToEnd()
             End Using
+            p.Close()
 
             ' The text after the first "Print" on a line of the net view output is used as the
             ' printer's serial number. For example, "LJ01   Print   SN4471" gives "SN4471". If the
             ' share name itself contains "Print", the cut happens at that earlier position.
-            For Each line As String In output.Split(Environment.NewLine)
+            For Each line As String In output.Split({Environment.NewLine}, StringSplitOptions.None)
                 If line.Contains("Print") Then
                     line = Trim(line.Substring(line.IndexOf("Print") + 5, line.Length - line.IndexOf("Print") - 5))
 
@@ -347,9 +348,12 @@ Partial Public Class versaAssetsClient
                             Catch ex As Exception
                                 logDetails &= Now & " >> Error Saving Network Printer: " & ex.Source & "; " & ex.Message & "<br />"
 
-                                ' Status -2 marks a failed printer scan. This call is outside any
-                                ' Try, so if it throws, the outer handler ends the whole loop.
-                                webService.SaveAgentScans(intAssetID, 2, logDetails, -2)
+                                ' Status -2 marks a failed printer scan. A failure of this call
+                                ' leaves the error in logDetails, and the loop goes on.
+                                Try
+                                    webService.SaveAgentScans(intAssetID, 2, logDetails, -2)
+                                Catch
+                                End Try
                             End Try
                         End If
 

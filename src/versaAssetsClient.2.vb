@@ -175,9 +175,10 @@ Partial Public Class versaAssetsClient
         Using sr As System.IO.StreamReader = p.StandardOutput
             output = sr.ReadToEnd
         End Using
+        p.Close()
 
 
-        Dim lines As String() = output.Split(Environment.NewLine)
+        Dim lines As String() = output.Split({Environment.NewLine}, StringSplitOptions.None)
         Dim allComputers As New System.Collections.Specialized.StringCollection
 
         For Each line As String In lines

@@ -485,10 +485,12 @@ Partial Public Class versaAssetsClient
                             Catch ex As Exception
                                 UpdateLogText("   >> webService.SaveSoftwareAsset failed. Error: " & ex.Message & vbNewLine)
                                 WriteToLogFile(strLogFile, Now() & " >> webService.SaveSoftwareAsset failed. Error: " & ex.Message)
-                                ' This call is outside any inner Try. If it throws, control
-                                ' reaches the outer catch and the remaining products are not
-                                ' scanned.
-                                webService.SaveAgentSoftwareScan(softwareAssetID, SoftwareProductDetails.ProductName & ": SaveSoftwareAsset failed. Error: " & ex.Message & "<br />", SoftwareScanStatus.ScanError)
+                                ' A failure of this report leaves the error logged above, and the
+                                ' remaining products are still scanned.
+                                Try
+                                    webService.SaveAgentSoftwareScan(softwareAssetID, SoftwareProductDetails.ProductName & ": SaveSoftwareAsset failed. Error: " & ex.Message & "<br />", SoftwareScanStatus.ScanError)
+                                Catch
+                                End Try
                             End Try
 
                         End If

@@ -27,73 +27,73 @@ Partial Public Class versaAssetsClient
         If uNCInstallPath <> "" Then
 
             ' The UNC branch builds ImpersonationHelper from the configured admin credentials
-            ' before touching the share. It is disposed only after the last web-service call of
-            ' this branch.
-            Dim oImp As New ImpersonationHelper(AdminUsername, Domain, Password)
+            ' before touching the share. It is disposed after the last web-service call of this
+            ' branch, or when the branch throws.
+            Using oImp As New ImpersonationHelper(AdminUsername, Domain, Password)
 
-            Dim thisdir As DirectoryInfo = New DirectoryInfo(uNCInstallPath)
+                Dim thisdir As DirectoryInfo = New DirectoryInfo(uNCInstallPath)
 
-            If thisdir.Exists Then
-                ' GetFiles lists only the top directory, so files in subfolders are not reported.
-                For Each fName As String In Directory.GetFiles(uNCInstallPath)
-                    fInfo = New FileInfo(fName)
+                If thisdir.Exists Then
+                    ' GetFiles lists only the top directory, so files in subfolders are not reported.
+                    For Each fName As String In Directory.GetFiles(uNCInstallPath)
+                        fInfo = New FileInfo(fName)
 
-                    If fInfo.Extension = ".exe" Or fInfo.Extension = ".dll" Then
+                        If fInfo.Extension = ".exe" Or fInfo.Extension = ".dll" Then
 
-                        Try
-                            Dim x As FileVersionInfo = FileVersionInfo.GetVersionInfo(fName)
+                            Try
+                                Dim x As FileVersionInfo = FileVersionInfo.GetVersionInfo(fName)
 
-                            iFile.FileName = IIf(String.IsNullOrEmpty(fInfo.Name), "Invalid Filename", fInfo.Name)
-                            iFile.FileDescription = IIf(String.IsNullOrEmpty(x.FileDescription), "Invalid file description", x.FileDescription)
-                            If Not String.IsNullOrEmpty(x.FileVersion) Then
-                                ' Commas are stripped and then every run of characters outside
-                                ' printable ASCII 0x20 to 0x7E is removed, so a version of "6, 1,
-                                ' 7601" is sent as "6 1 7601" and any control characters are
-                                ' dropped.
-                                iFile.FileVersion = Replace(x.FileVersion, ",", "")
-                                Dim r As New System.Text.RegularExpressions.Regex("[^\x20-\x7E]+", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-                                iFile.FileVersion = r.Replace(iFile.FileVersion, "")
-                            Else
-                                iFile.FileVersion = ""
-                            End If
+                                iFile.FileName = IIf(String.IsNullOrEmpty(fInfo.Name), "Invalid Filename", fInfo.Name)
+                                iFile.FileDescription = IIf(String.IsNullOrEmpty(x.FileDescription), "Invalid file description", x.FileDescription)
+                                If Not String.IsNullOrEmpty(x.FileVersion) Then
+                                    ' Commas are stripped and then every run of characters outside
+                                    ' printable ASCII 0x20 to 0x7E is removed, so a version of "6, 1,
+                                    ' 7601" is sent as "6 1 7601" and any control characters are
+                                    ' dropped.
+                                    iFile.FileVersion = Replace(x.FileVersion, ",", "")
+                                    Dim r As New System.Text.RegularExpressions.Regex("[^\x20-\x7E]+", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+                                    iFile.FileVersion = r.Replace(iFile.FileVersion, "")
+                                Else
+                                    iFile.FileVersion = ""
+                                End If
 
-                            iFile.FileSize = fInfo.Length
+                                iFile.FileSize = fInfo.Length
 
-                            If Not String.IsNullOrEmpty(iFile.FileName) Or iFile.FileName <> "Invalid Filename" Then
-                                ' FileCount is passed to both calls as the file index, which ties
-                                ' each file record to its inventory record.
-                                webService.SaveSoftwareFile(FileCount, AssetID, iFile.FileName, iFile.FileDescription, iFile.FileVersion, iFile.FileSize)
-                                ' The file's last write time is sent in 24-hour "yyyy-MM-dd
-                                ' HH:mm:ss" form, so 2:05 PM becomes "14:05:00".
-                                webService.SaveSoftwareInventory(ClientID, AssetID, FileCount, installPath, Format(fInfo.LastWriteTime, "yyyy-MM-dd HH:mm:ss"))
-                                If blnVerboseLogging Then WriteToLogFile(strLogFile, Now & " >> File details saved for '" & iFile.FileName & "' against ClientID: " & ClientID.ToString)
-                                ' FileCount advances only after both web-service saves return, so
-                                ' it counts saved files, and the FileCount = 0 check after the
-                                ' loop relies on that.
-                                FileCount = FileCount + 1
-                            End If
-                        Catch ex As Exception
-                            Dim debugstr As String = "Path=" & installPath & vbCrLf & "fileId=" & FileCount & vbCrLf & "AssetId=" & AssetID & vbCrLf & "FileName=" & iFile.FileName & vbCrLf & "FileDescription=" & iFile.FileDescription & vbCrLf & "FileVersion=" & iFile.FileVersion & vbCrLf & "FileSize= " & iFile.FileSize & vbCrLf & "ClientID= " & ClientID & vbCrLf
-                            WriteToLogFile(strLogFile, Now & " >> SaveFileDetails() Error. " & debugstr & vbCrLf & "Source: " & ex.Source & vbCrLf & " Message: " & ex.Message)
-                            ' On failure the exception message takes the place of the description,
-                            ' with the product's version and a size of 0. The inventory record
-                            ' uses index 0 and the current time instead of the file's time.
-                            webService.SaveSoftwareFile(FileCount, AssetID, iFile.FileName, ex.Message, productVersion, 0)
-                            webService.SaveSoftwareInventory(ClientID, AssetID, 0, installPath, Format(Now, "yyyy-MM-dd HH:mm:ss"))
-                        End Try
-                    End If
-                Next
-            End If
+                                If Not String.IsNullOrEmpty(iFile.FileName) Or iFile.FileName <> "Invalid Filename" Then
+                                    ' FileCount is passed to both calls as the file index, which ties
+                                    ' each file record to its inventory record.
+                                    webService.SaveSoftwareFile(FileCount, AssetID, iFile.FileName, iFile.FileDescription, iFile.FileVersion, iFile.FileSize)
+                                    ' The file's last write time is sent in 24-hour "yyyy-MM-dd
+                                    ' HH:mm:ss" form, so 2:05 PM becomes "14:05:00".
+                                    webService.SaveSoftwareInventory(ClientID, AssetID, FileCount, installPath, Format(fInfo.LastWriteTime, "yyyy-MM-dd HH:mm:ss"))
+                                    If blnVerboseLogging Then WriteToLogFile(strLogFile, Now & " >> File details saved for '" & iFile.FileName & "' against ClientID: " & ClientID.ToString)
+                                    ' FileCount advances only after both web-service saves return, so
+                                    ' it counts saved files, and the FileCount = 0 check after the
+                                    ' loop relies on that.
+                                    FileCount = FileCount + 1
+                                End If
+                            Catch ex As Exception
+                                Dim debugstr As String = "Path=" & installPath & vbCrLf & "fileId=" & FileCount & vbCrLf & "AssetId=" & AssetID & vbCrLf & "FileName=" & iFile.FileName & vbCrLf & "FileDescription=" & iFile.FileDescription & vbCrLf & "FileVersion=" & iFile.FileVersion & vbCrLf & "FileSize= " & iFile.FileSize & vbCrLf & "ClientID= " & ClientID & vbCrLf
+                                WriteToLogFile(strLogFile, Now & " >> SaveFileDetails() Error. " & debugstr & vbCrLf & "Source: " & ex.Source & vbCrLf & " Message: " & ex.Message)
+                                ' On failure the exception message takes the place of the description,
+                                ' with the product's version and a size of 0. The inventory record
+                                ' uses index 0 and the current time instead of the file's time.
+                                webService.SaveSoftwareFile(FileCount, AssetID, iFile.FileName, ex.Message, productVersion, 0)
+                                webService.SaveSoftwareInventory(ClientID, AssetID, 0, installPath, Format(Now, "yyyy-MM-dd HH:mm:ss"))
+                            End Try
+                        End If
+                    Next
+                End If
 
-            ' This placeholder row under the product name is sent when nothing was saved: the
-            ' folder is missing, holds no .exe or .dll, or every file failed.
-            If FileCount = 0 Then
-                webService.SaveSoftwareFile(0, AssetID, productName, "No file dependency detected for software.", productVersion, 0)
-                webService.SaveSoftwareInventory(ClientID, AssetID, 0, installPath, Format(Now, "yyyy-MM-dd HH:mm:ss"))
-                If blnVerboseLogging Then WriteToLogFile(strLogFile, Now & " >> Saved software inventory AssetID: " & AssetID.ToString & " against ClientID: " & ClientID.ToString)
-            End If
+                ' This placeholder row under the product name is sent when nothing was saved: the
+                ' folder is missing, holds no .exe or .dll, or every file failed.
+                If FileCount = 0 Then
+                    webService.SaveSoftwareFile(0, AssetID, productName, "No file dependency detected for software.", productVersion, 0)
+                    webService.SaveSoftwareInventory(ClientID, AssetID, 0, installPath, Format(Now, "yyyy-MM-dd HH:mm:ss"))
+                    If blnVerboseLogging Then WriteToLogFile(strLogFile, Now & " >> Saved software inventory AssetID: " & AssetID.ToString & " against ClientID: " & ClientID.ToString)
+                End If
 
-            oImp.Dispose()
+            End Using
 
         Else
             ' The local branch builds no ImpersonationHelper and runs under the current account.
@@ -158,7 +158,8 @@ Partial Public Class versaAssetsClient
             oXMLDoc.Load(strCSXMLFile)
             ' If the file or the element is missing, the exception is swallowed below and an empty
             ' string is returned.
-            childElmList = oXMLDoc.GetElementsByTagName("connectionStrings").Item(0).ChildNodes
+            ' Only the child elements are read: a comment among them has no attributes.
+            childElmList = oXMLDoc.GetElementsByTagName("connectionStrings").Item(0).SelectNodes("*")
             strConnectionName = String.Empty
             strConnectionString = String.Empty
             For Each myNode As XmlNode In childElmList

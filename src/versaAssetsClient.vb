@@ -108,16 +108,16 @@ Partial Public Class versaAssetsClient
         WriteToLogFile(strLogFile, Now & " >> " & VersionInfo.Product & " has finished scanning.")
 
         UpdateLogText(vbCrLf & vbCrLf)
-        ' Sets the abort flag first. The worker thread is aborted only if it is still in the
-        ' Running state.
+        ' Sets the abort flag first. The worker thread is aborted while it is alive, also when it
+        ' waits on a web service call.
         blnAbortThread = True
-        If Me._objThread.ThreadState = System.Threading.ThreadState.Running Then Me._objThread.Abort()
+        If Me._objThread.IsAlive Then Me._objThread.Abort()
 
     End Sub
 
     ''' <summary>
     ''' Handles eventThreadComplete, which the worker thread raises: ThreadComplete runs on the
-    ''' form's own thread, and the worker, waiting here and so not Running, ends itself after it.
+    ''' form's own thread and aborts the worker waiting here, which else ends itself after it.
     ''' </summary>
     Private Sub OnThreadComplete()
         If Me.InvokeRequired Then
@@ -165,13 +165,12 @@ Partial Public Class versaAssetsClient
 
                 ' Test using the webservice is running, if yes, then test for dbLogFileName and dbPath. Make sure default log file path is blank
                 If blnUseDBPath = True Then
-                    ' The reply must have the form "path;size". Without a ';' there is no element
-                    ' 1, so the line below throws and the Catch logs it. The size text is
-                    ' converted to Integer implicitly.
+                    ' The reply has the form "path;size". Without a ';' there is no size, and
+                    ' MaxLogFileSize stays. The size text is converted to Integer implicitly.
                     Dim strTemp() As String = Split(webService.GetLogFilePath(), ";")
                     If strTemp.Length > 0 Then
                         strLogFilePath = strTemp(0)
-                        intMaxLogFileSize = strTemp(1)
+                        If strTemp.Length > 1 Then intMaxLogFileSize = strTemp(1)
                     End If
                 End If
 
@@ -308,6 +307,8 @@ Partial Public Class versaAssetsClient
             ScanDuration = TimeSpan.FromSeconds(0)
             SingleScanDuration = TimeSpan.FromSeconds(0)
             TotalSoftwareScanned = 0
+            TotalPCScanned = 0
+            TotalFailedConnect = 0
             blnAbortThread = False
             Me.btnStart.Enabled = True
             Me.btnStart.Text = "Cancel"
@@ -369,8 +370,9 @@ Partial Public Class versaAssetsClient
                     UpdateLogText(" IP range end: " & IPRangeEnd & vbCrLf)
 
                     ' Computer discovery has a fixed precedence: an IP range comes first, then
-                    ' NetView, then the full network listing.
-                    computers = GetAllComputersWithinIPRange()
+                    ' NetView, then the full network listing. A range that is not valid finds
+                    ' no computers.
+                    If blnIPRangeIsValid Then computers = GetAllComputersWithinIPRange()
                 Else
 
                     If UseNetView = True Then 'scan using netview
@@ -477,9 +479,12 @@ Partial Public Class versaAssetsClient
                     Catch ex As Exception
                         WriteToLogFile(strLogFile, Now & " >> Error connecting to computer '" & remoteComputer & "'. " & ex.Message)
                         logDetails &= Now() & " >> Error connecting to computer: '" & remoteComputer & "'. " & ex.Source & "; " & ex.Message & "<br />"
-                        ' This call sits outside any inner Try. If it throws, the outer Catch ends
-                        ' the loop for all remaining computers.
-                        webService.SaveAgentScans(intAssetID, ScanStatus.FailedConnection, logDetails, ScanRetValue.OnlyUpdateStartandEndTime)
+                        ' A failure of this report leaves the error logged above, and the loop
+                        ' goes on with the remaining computers.
+                        Try
+                            webService.SaveAgentScans(intAssetID, ScanStatus.FailedConnection, logDetails, ScanRetValue.OnlyUpdateStartandEndTime)
+                        Catch
+                        End Try
 
                         UpdateLogText(" - Failed!" & vbCrLf)
                         TotalFailedConnect += 1

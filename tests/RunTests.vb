@@ -54,6 +54,24 @@ Public Class RunTests
             Assert.Equal(saved, service.Records("SoftwareProduct").Count)
             Assert.True(saved < 300)
         End Using
+
+        ' A Cancel while the scan waits on a service that does not answer ends the scan there.
+        Dim silent As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, New Uri(Global.norleVan.My.MySettings.Default.AssetsWebService).Port)
+        silent.Start()
+        Try
+            Dim waiting As InsideProgram = InsideProgram.Create(New ProgramCopy(Nothing))
+            waiting.Show()
+            waiting.OnFormThread("btnStart.PerformClick")
+            Dim accepted As Task(Of Net.Sockets.TcpClient) = silent.AcceptTcpClientAsync()
+            Assert.True(accepted.Wait(30000), "the scan did not call the service")
+            Using connection As Net.Sockets.TcpClient = accepted.Result
+                Threading.Thread.Sleep(500)
+                waiting.OnFormThread("btnStart.PerformClick")
+                Assert.True(waiting.ScanEnded(10000), "the scan went on waiting after Cancel")
+            End Using
+        Finally
+            silent.Stop()
+        End Try
     End Sub
 
     <Fact>

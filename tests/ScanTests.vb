@@ -36,6 +36,11 @@ Public Class ScanTests
             Dim repositoryFolder As String = Repository(
                 Sub(computer)
                     SetProperty(Instance(computer, "Win32_BIOS"), "SerialNumber", "To Be Filled By O.E.M.")
+                    ' A card reader with no media reports no size.
+                    Dim disk As XElement = Instance(computer, "Win32_DiskDrive")
+                    Dim cardReader As New XElement(disk)
+                    cardReader.Elements("property").First(Function(p) p.@name = "Size").Attribute("value").Remove()
+                    disk.AddBeforeSelf(cardReader)
                     Dim product As XElement = Instance(computer, "Win32_Product")
                     Dim update As New XElement(product)
                     SetProperty(update, "Name", "Update for Sample Office Suite (KB2)")
@@ -49,6 +54,7 @@ Public Class ScanTests
                 End Sub)
             copy.Environment("WMI_REPOSITORY") = repositoryFolder
             copy.RunSilently()
+            Assert.Equal({"0", "500105249280", "1000202273280"}, service.Records("Disk").Select(Function(r) r.@Size))
             Dim products As List(Of String) = service.Records("SoftwareProduct").Select(Function(r) r.@ProductName).ToList()
             Assert.Equal({"Sample Office Suite", "Registry App"}, products)
             ' ProductState 0x41000: enabled and up to date; 0x61110: enabled, out of date; 0x60100: off.
