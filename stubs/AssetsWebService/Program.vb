@@ -1,5 +1,5 @@
 ' Stand-in for the asset web service, which can't be had here. It answers SOAP 1.1
-' document/literal requests for the operations of src/ixvadorAssetsWebService/Reference.vb (same
+' document/literal requests for the operations of src/versaAssetsWebService/Reference.vb (same
 ' names, parameters and namespace http://www.alreren.com/), as an .asmx service replies, and does
 ' the service's work on records that it keeps. After each call it writes all of them to one XML
 ' file, which it reads back when it starts.
