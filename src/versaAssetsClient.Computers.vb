@@ -1,7 +1,5 @@
-Imports norleVan.SystemManagement
 Imports System.Management
 Imports System.DirectoryServices
-Imports versaAssets.Win32API
 Imports System.Net
 Imports System.Net.Mail
 

@@ -3,7 +3,6 @@ Imports System.Management
 Imports System.Security.Cryptography
 Imports System.Environment
 Imports System.Resources
-Imports System.Deployment.Internal.CodeSigning
 Imports Microsoft.Win32
 Imports norleVan.Logging
 Imports norleVan.versaAssetsWebService
