@@ -51,7 +51,7 @@ Public Class Installer1
                     'get the key string
                     For Each attrib In attrColl
                         If String.Compare(attrib.Name, "key") = 0 Then
-                            key = attrib.InnerXml.ToString()
+                            key = attrib.InnerXml
                         End If
 
                         'remember the value attribute

@@ -40,11 +40,6 @@ Public Class Logging
         Dim blnReturn As Boolean = False
         Try
             If System.IO.File.Exists(strFilename) = True Then
-                Dim FI As New System.IO.FileInfo(strFilename)
-                Dim length As Long
-
-                length = FI.Length
-
                 If System.IO.File.Exists(Microsoft.VisualBasic.Left(strFilename, Microsoft.VisualBasic.Len(strFilename) - 4) & ".bak") Then
                     System.IO.File.Delete(Microsoft.VisualBasic.Left(strFilename, Microsoft.VisualBasic.Len(strFilename) - 4) & ".bak")
                 End If

@@ -183,10 +183,9 @@ Partial Public Class versaAssetsClient
             Dim sql As String = "SELECT * FROM Win32_OperatingSystem"
             Dim searcher As ManagementObjectSearcher = ManagementObjectSearchWithNotification(scope, sql)
 
-            Dim i As New ManagementObject
             ' Only the first result is used. With no result, i is Nothing, and the next read
             ' throws into the Catch.
-            i = CType(searcher.Get.Cast(Of Object).ElementAtOrDefault(0), ManagementObject)
+            Dim i As ManagementObject = searcher.Get.Cast(Of ManagementObject).ElementAtOrDefault(0)
 
             objOS.OsName = i("name").ToString
             ' The WMI Name has the form "caption|windows folder|boot partition"; only the text
@@ -223,8 +222,7 @@ Partial Public Class versaAssetsClient
             Dim sql As String = "SELECT * FROM Win32_ComputerSystem"
             Dim searcher As ManagementObjectSearcher = ManagementObjectSearchWithNotification(scope, sql)
 
-            Dim i As New ManagementObject
-            i = CType(searcher.Get.Cast(Of Object).ElementAtOrDefault(0), ManagementObject)
+            Dim i As ManagementObject = searcher.Get.Cast(Of ManagementObject).ElementAtOrDefault(0)
 
             objCS.Description = CStr(i("Description"))
             objCS.Domain = CStr(i("Domain"))
@@ -428,7 +426,7 @@ Partial Public Class versaAssetsClient
                 ' Defaults are reset for each drive so that a removable drive with no media, whose
                 ' Size and FreeSpace are null, still gets numeric text for CLng and is saved as
                 ' "Unknown" with 0 sizes.
-                objLD.Name = "Unknown" : objLD.Size = CStr(0) : objLD.FreeSpace = CStr(0)
+                objLD.Name = "Unknown" : objLD.Size = "0" : objLD.FreeSpace = "0"
                 If Not IsNothing(i("Name")) Then
                     objLD.Name = Clean(i("Name").ToString)
                 End If

@@ -205,11 +205,9 @@ Partial Public Class versaAssetsClient
         ' With options, the connection uses the credentials in connOptions. Without them, it uses
         ' the identity of the running process.
         If UseOptions Then
-            Dim Preset As New System.Management.ManagementScope("\\" & computer & "\root\cimv2", connOptions)
-            Return Preset
+            Return New System.Management.ManagementScope("\\" & computer & "\root\cimv2", connOptions)
         Else
-            Dim Blank As New System.Management.ManagementScope("\\" & computer & "\root\cimv2")
-            Return Blank
+            Return New System.Management.ManagementScope("\\" & computer & "\root\cimv2")
         End If
     End Function
 
@@ -224,13 +222,11 @@ Partial Public Class versaAssetsClient
         If scope Is Nothing Then
             Query = New Management.ManagementObjectSearcher(queryString)
         Else
-            Dim Mysquery As Management.ObjectQuery
             Try
-                Mysquery = New Management.ObjectQuery(queryString)
                 ' Building the searcher does not connect. Connection and query errors surface
                 ' later at Get, not in this Try. If construction itself fails, Nothing is returned
                 ' and the caller's Get throws.
-                Query = New Management.ManagementObjectSearcher(scope, Mysquery)
+                Query = New Management.ManagementObjectSearcher(scope, New Management.ObjectQuery(queryString))
             Catch ex As Exception
                 WriteToLogFile(strLogFile, Now & " >> Error in running WMI query: " & ex.Message)
             End Try
@@ -521,9 +517,7 @@ Partial Public Class versaAssetsClient
                 ' the scope passed in.
                 Dim strComputerName As String = GetOperatingSystemDetails(scope).ComputerName
                 scope = New System.Management.ManagementScope("\\" & strComputerName & "\" & "root\SecurityCenter2", connOptions)
-                Dim Mysquery As Management.ObjectQuery
-                Mysquery = New Management.ObjectQuery(querystring)
-                Query = New Management.ManagementObjectSearcher(scope, Mysquery)
+                Query = New Management.ManagementObjectSearcher(scope, New Management.ObjectQuery(querystring))
             Catch ex As Exception
                 WriteToLogFile(strLogFile, Now & " >> Error in running AntiVirus detection: " & ex.Message)
             End Try

@@ -171,11 +171,11 @@ Partial Public Class versaAssetsClient
                 For Each singleAttrib In oAttributeCollection
                     ' Attribute names are matched case-sensitively, unlike the connection name.
                     If String.Compare(singleAttrib.Name, "name") = 0 Then
-                        strConnectionName = singleAttrib.InnerXml.ToString
+                        strConnectionName = singleAttrib.InnerXml
                     End If
 
                     If String.Compare(singleAttrib.Name, "connectionString") = 0 Then
-                        strConnectionString = singleAttrib.InnerXml.ToString
+                        strConnectionString = singleAttrib.InnerXml
                     End If
                 Next
 
@@ -329,14 +329,13 @@ Partial Public Class versaAssetsClient
         'dividing to both name and value.
 
         Dim openFileName As String = Application.ExecutablePath & ".config"
-        Dim strXMLNodeText, strAttributeValue As String
+        Dim strXMLNodeText As String
         Dim custAttributeCollection As XmlAttributeCollection
         Dim custFileAttribute As XmlAttribute = Nothing, custFileAttributeValue As XmlAttribute = Nothing
         Dim isError As Boolean = False
 
         If File.Exists(openFileName) Then
             strXMLNodeText = String.Empty
-            strAttributeValue = String.Empty
             Dim custXMLDoc As XmlDocument = New XmlDocument
             custXMLDoc.Load(openFileName)
 
@@ -352,7 +351,7 @@ Partial Public Class versaAssetsClient
                     If InStr(ElementNode.Name, "#", CompareMethod.Text) = 0 Then
                         For Each custFileAttribute In custAttributeCollection
                             If String.Compare(custFileAttribute.Name, "key") = 0 Then
-                                strXMLNodeText = custFileAttribute.InnerXml.ToString
+                                strXMLNodeText = custFileAttribute.InnerXml
                             End If
                             If String.Compare(custFileAttribute.Name, "value") = 0 Then
                                 custFileAttributeValue = custFileAttribute
@@ -392,13 +391,13 @@ Public Class VersionInfo
 
     Public Shared ReadOnly Property AsmName As String
         Get
-            Return Reflection.Assembly.GetExecutingAssembly().GetName.Name.ToString
+            Return Reflection.Assembly.GetExecutingAssembly().GetName.Name
         End Get
     End Property
 
     Public Shared ReadOnly Property AsmFQName As String
         Get
-            Return Reflection.Assembly.GetExecutingAssembly().GetName.FullName.ToString
+            Return Reflection.Assembly.GetExecutingAssembly().GetName.FullName
         End Get
     End Property
 

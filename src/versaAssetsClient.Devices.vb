@@ -221,11 +221,9 @@ Partial Public Class versaAssetsClient
         Try
             Dim query As String = "SELECT * FROM Win32_BIOS"
             Dim searcher As ManagementObjectSearcher = ManagementObjectSearchWithNotification(scope, query)
-            Dim wmi As New ManagementObject
-
             ' Only the first BIOS instance is read. With no instance, the following property
             ' access fails and is caught below.
-            wmi = searcher.Get().Cast(Of ManagementObject)()(0)
+            Dim wmi As ManagementObject = searcher.Get().Cast(Of ManagementObject)()(0)
 
             BiosDetails.SerialNumber = Trim(wmi.Item("SerialNumber"))
             ' The SMBIOS version string is preferred when SMBIOS is present. Otherwise the generic
@@ -253,9 +251,7 @@ Partial Public Class versaAssetsClient
         Try
             Dim query As String = "SELECT * FROM Win32_PageFileUsage"
             Dim searcher As ManagementObjectSearcher = ManagementObjectSearchWithNotification(scope, query)
-            Dim wmi As New ManagementObject
-
-            wmi = searcher.Get().Cast(Of ManagementObject)()(0)
+            Dim wmi As ManagementObject = searcher.Get().Cast(Of ManagementObject)()(0)
 
             ' AllocatedBaseSize is in megabytes and is converted to bytes in ULong. For example,
             ' 4096 MB becomes 4096 * 1024 * 1024 = 4,294,967,296, which would overflow Int32. Only
@@ -280,9 +276,7 @@ Partial Public Class versaAssetsClient
         Try
             Dim query As String = "SELECT * FROM Win32_SystemEnclosure"
             Dim searcher As ManagementObjectSearcher = ManagementObjectSearchWithNotification(scope, query)
-            Dim wmi As New ManagementObject
-
-            wmi = searcher.Get().Cast(Of ManagementObject)()(0)
+            Dim wmi As ManagementObject = searcher.Get().Cast(Of ManagementObject)()(0)
 
             ' chassisTypes is an array, and only its first entry decides the result.
             Dim values_chassis() As UInt16 = wmi.Item("chassisTypes")

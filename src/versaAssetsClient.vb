@@ -256,10 +256,9 @@ Partial Public Class versaAssetsClient
 
     Private Function GetCommandLineArgs() As String()
 
-        Dim strSeperator As String = "/"
         ' Command() holds only the arguments, not the program name. Splitting on "/" turns "/S"
         ' into "" and "S", and the caller trims and lowercases each piece.
-        Return Command().Split(strSeperator.ToCharArray())
+        Return Command().Split("/"c)
 
     End Function
 
@@ -455,7 +454,6 @@ Partial Public Class versaAssetsClient
                             UpdateLogText(" - Success!" & vbCrLf)
                             UpdateLogText(" Determining computer serial number ..." & vbCrLf)
 
-                            bios = New BiosDetails()
                             bios = GetBiosDetails(GetScope(remoteComputer, True))
                             ' An empty serial number or the OEM placeholder is replaced by the
                             ' computer name, so GetAssetID always receives a non-empty key.

@@ -93,9 +93,6 @@ Namespace System.Management
     Public Class ManagementObject
         Private ReadOnly values As New Dictionary(Of String, PropertyData)(StringComparer.OrdinalIgnoreCase)
 
-        Public Sub New()
-        End Sub
-
         Friend Sub New(instance As XElement)
             For Each p As XElement In instance.Elements("property")
                 values(p.@name) = New PropertyData(Repository.ReadValue(p))
