@@ -183,29 +183,29 @@ Partial Public Class versaAssetsClient
             Dim sql As String = "SELECT * FROM Win32_OperatingSystem"
             Dim searcher As ManagementObjectSearcher = ManagementObjectSearchWithNotification(scope, sql)
 
-            ' Only the first result is used. With no result, i is Nothing, and the next read
+            ' Only the first result is used. With no result, wmi is Nothing, and the next read
             ' throws into the Catch.
-            Dim i As ManagementObject = searcher.Get.Cast(Of ManagementObject).ElementAtOrDefault(0)
+            Dim wmi As ManagementObject = searcher.Get.Cast(Of ManagementObject).ElementAtOrDefault(0)
 
-            objOS.OsName = i("name").ToString
+            objOS.OsName = wmi("name").ToString
             ' The WMI Name has the form "caption|windows folder|boot partition"; only the text
             ' before the first "|" is kept.
             If objOS.OsName.Contains("|") = True Then objOS.OsName = objOS.OsName.Substring(0, objOS.OsName.IndexOf("|"))
 
             ' The suffix is added only when the major version is nonzero, e.g. major 1 and minor 0
             ' give " SP1.0".
-            If CInt(i("ServicePackMajorVersion")) <> 0 Then
-                objOS.OsName = Trim(objOS.OsName) & " SP" & i("ServicePackMajorVersion").ToString & "." & i("ServicePackMinorVersion").ToString
+            If CInt(wmi("ServicePackMajorVersion")) <> 0 Then
+                objOS.OsName = Trim(objOS.OsName) & " SP" & wmi("ServicePackMajorVersion").ToString & "." & wmi("ServicePackMinorVersion").ToString
             End If
 
-            objOS.Version = i("version").ToString
-            objOS.ComputerName = i("csname").ToString
-            objOS.SerialNumber = i("serialNumber").ToString
-            objOS.Description = i("Description").ToString
-            objOS.TotalVirtualMemory = i("TotalVirtualMemorySize").ToString
+            objOS.Version = wmi("version").ToString
+            objOS.ComputerName = wmi("csname").ToString
+            objOS.SerialNumber = wmi("serialNumber").ToString
+            objOS.Description = wmi("Description").ToString
+            objOS.TotalVirtualMemory = wmi("TotalVirtualMemorySize").ToString
             ' LastBootUpTime is a CIM datetime (yyyymmddHHMMSS.ffffff+UUU); the first 8 characters
             ' keep only the yyyymmdd date part.
-            objOS.LastBootUpTime = Clean(Strings.Left(i("LastBootUpTime").ToString, 8))
+            objOS.LastBootUpTime = Clean(Strings.Left(wmi("LastBootUpTime").ToString, 8))
         Catch ex As Exception
             Logging.WriteToLogFile(strLogFile, Now() & " >> Error Getting Operating System Details. Error: " & ex.Message)
         End Try
@@ -222,25 +222,25 @@ Partial Public Class versaAssetsClient
             Dim sql As String = "SELECT * FROM Win32_ComputerSystem"
             Dim searcher As ManagementObjectSearcher = ManagementObjectSearchWithNotification(scope, sql)
 
-            Dim i As ManagementObject = searcher.Get.Cast(Of ManagementObject).ElementAtOrDefault(0)
+            Dim wmi As ManagementObject = searcher.Get.Cast(Of ManagementObject).ElementAtOrDefault(0)
 
-            objCS.Description = CStr(i("Description"))
-            objCS.Domain = CStr(i("Domain"))
-            objCS.Model = CStr(i("Model"))
-            If Not i("Roles") Is Nothing Then
-                For Each Role As String In CType(i("Roles"), String())
+            objCS.Description = CStr(wmi("Description"))
+            objCS.Domain = CStr(wmi("Domain"))
+            objCS.Model = CStr(wmi("Model"))
+            If Not wmi("Roles") Is Nothing Then
+                For Each Role As String In CType(wmi("Roles"), String())
                     ' Roles are joined with a trailing separator, e.g. {"A","B"} gives "A, B, ".
                     objCS.Roles += Role + ", "
                 Next
             End If
-            objCS.UserName = CStr(i("UserName"))
+            objCS.UserName = CStr(wmi("UserName"))
             ' WMI reports no UserName when nobody is signed in at the console, so the last
             ' logged-on user is used instead.
             If objCS.UserName Is Nothing Or String.IsNullOrEmpty(objCS.UserName) Then objCS.UserName = GetLastLoggedOnUser(scope)
-            objCS.Manufacturer = CStr(i("Manufacturer"))
-            objCS.NumberOfProcessors = CInt(i("NumberOfProcessors"))
-            objCS.SystemType = CStr(i("SystemType"))
-            objCS.TotalPhysicalMemory = CStr(i("TotalPhysicalMemory"))
+            objCS.Manufacturer = CStr(wmi("Manufacturer"))
+            objCS.NumberOfProcessors = CInt(wmi("NumberOfProcessors"))
+            objCS.SystemType = CStr(wmi("SystemType"))
+            objCS.TotalPhysicalMemory = CStr(wmi("TotalPhysicalMemory"))
         Catch ex As Exception
             Logging.WriteToLogFile(strLogFile, Now() & " >> Error Getting System Details. Error: " & ex.Message)
         End Try
@@ -261,17 +261,17 @@ Partial Public Class versaAssetsClient
 
             Dim searcher As ManagementObjectSearcher = ManagementObjectSearchWithNotification(scope, sql)
 
-            For Each i As ManagementObject In searcher.Get
-                objP.CurrentClockSpeed = CInt(i("currentclockspeed"))
-                objP.DeviceID = CStr(i("DeviceId"))
-                objP.Family = CInt(i("Family"))
-                objP.Manufacturer = CStr(i("Manufacturer"))
-                objP.MaxClockSpeed = CInt(i("MaxClockSpeed"))
-                objP.Name = CStr(i("Name"))
-                objP.Version = CStr(i("Version"))
-                objP.ProcessorID = CStr(i("ProcessorId"))
-                objP.ProcessorType = CInt(i("ProcessorType"))
-                objP.Revision = CInt(i("Revision"))
+            For Each wmi As ManagementObject In searcher.Get
+                objP.CurrentClockSpeed = CInt(wmi("currentclockspeed"))
+                objP.DeviceID = CStr(wmi("DeviceId"))
+                objP.Family = CInt(wmi("Family"))
+                objP.Manufacturer = CStr(wmi("Manufacturer"))
+                objP.MaxClockSpeed = CInt(wmi("MaxClockSpeed"))
+                objP.Name = CStr(wmi("Name"))
+                objP.Version = CStr(wmi("Version"))
+                objP.ProcessorID = CStr(wmi("ProcessorId"))
+                objP.ProcessorType = CInt(wmi("ProcessorType"))
+                objP.Revision = CInt(wmi("Revision"))
 
                 ' The save runs before the audit text, so a failed save also drops this item's
                 ' detail block and all later items.
@@ -313,31 +313,31 @@ Partial Public Class versaAssetsClient
 
             Dim searcher As ManagementObjectSearcher = ManagementObjectSearchWithNotification(scope, sql)
 
-            For Each i As ManagementObject In searcher.Get
+            For Each wmi As ManagementObject In searcher.Get
                 ' A fresh object is needed for each adapter because the gateway, address and
                 ' subnet fields are built up with +=; reusing one object would carry the previous
                 ' adapter's lists into the next.
                 objN = New NetworkDetails
-                If Not i("DefaultIPGateway") Is Nothing Then
-                    For Each IPGateway As String In CType(i("DefaultIPGateway"), String())
+                If Not wmi("DefaultIPGateway") Is Nothing Then
+                    For Each IPGateway As String In CType(wmi("DefaultIPGateway"), String())
                         objN.DefaultIPGateway += IPGateway + " - "
                     Next
                 End If
-                objN.DHCPEnabled = CBool(i("DHCPEnabled"))
-                objN.Index = CInt(i("Index"))
-                If Not i("IPAddress") Is Nothing Then
-                    For Each IPAddress As String In CType(i("IPAddress"), String())
+                objN.DHCPEnabled = CBool(wmi("DHCPEnabled"))
+                objN.Index = CInt(wmi("Index"))
+                If Not wmi("IPAddress") Is Nothing Then
+                    For Each IPAddress As String In CType(wmi("IPAddress"), String())
                         objN.IPAddress += IPAddress + " - "
                     Next
                 End If
-                If Not i("IPSubnet") Is Nothing Then
-                    For Each IPSubnet As String In CType(i("IPSubnet"), String())
+                If Not wmi("IPSubnet") Is Nothing Then
+                    For Each IPSubnet As String In CType(wmi("IPSubnet"), String())
                         objN.IPSubnet += IPSubnet + " - "
                     Next
                 End If
-                objN.MACAddress = CStr(i("MACAddress"))
-                objN.ServiceName = CStr(i("ServiceName"))
-                objN.DHCPServer = CStr(i("DHCPServer"))
+                objN.MACAddress = CStr(wmi("MACAddress"))
+                objN.ServiceName = CStr(wmi("ServiceName"))
+                objN.DHCPServer = CStr(wmi("DHCPServer"))
 
                 webService.SaveNetwork(AssetID, counter, objN.DefaultIPGateway, objN.DHCPEnabled, objN.Index, objN.IPAddress, objN.IPSubnet, objN.MACAddress, objN.ServiceName, objN.DHCPServer)
 
@@ -371,19 +371,19 @@ Partial Public Class versaAssetsClient
 
             Dim searcher As ManagementObjectSearcher = ManagementObjectSearchWithNotification(scope, sql)
 
-            For Each i As ManagementObject In searcher.Get
-                objDS.PNPDeviceID = Clean(CStr(i("PNPDeviceID")))
-                objDS.Model = Clean(CStr(i("Model")))
-                objDS.Description = Clean(CStr(i("Description")))
-                objDS.DeviceID = Clean(CStr(i("DeviceID")))
-                objDS.InterfaceType = Clean(CStr(i("InterfaceType")))
-                objDS.Manufacturer = Clean(CStr(i("Manufacturer")))
-                objDS.MediaType = Clean(CStr(i("MediaType")))
-                objDS.Partitions = CInt(i("Partitions"))
-                objDS.Index = CInt(i("Index"))
+            For Each wmi As ManagementObject In searcher.Get
+                objDS.PNPDeviceID = Clean(CStr(wmi("PNPDeviceID")))
+                objDS.Model = Clean(CStr(wmi("Model")))
+                objDS.Description = Clean(CStr(wmi("Description")))
+                objDS.DeviceID = Clean(CStr(wmi("DeviceID")))
+                objDS.InterfaceType = Clean(CStr(wmi("InterfaceType")))
+                objDS.Manufacturer = Clean(CStr(wmi("Manufacturer")))
+                objDS.MediaType = Clean(CStr(wmi("MediaType")))
+                objDS.Partitions = CInt(wmi("Partitions"))
+                objDS.Index = CInt(wmi("Index"))
                 ' A null Size, as of a card reader with no media, is sent as 0. The Decimal round
                 ' trip throws on a non-numeric Size, which ends the scan of all remaining disks.
-                objDS.Size = CStr(Decimal.Parse(If(i("Size"), 0).ToString))
+                objDS.Size = CStr(Decimal.Parse(If(wmi("Size"), 0).ToString))
 
                 webService.SaveDisk(AssetID, counter, objDS.PNPDeviceID, objDS.Model, objDS.Description, objDS.DeviceID, objDS.Index, objDS.InterfaceType, objDS.Manufacturer, objDS.MediaType, objDS.Partitions, objDS.Size)
 
@@ -422,19 +422,19 @@ Partial Public Class versaAssetsClient
 
             Dim searcher As ManagementObjectSearcher = ManagementObjectSearchWithNotification(scope, sql)
 
-            For Each i As ManagementObject In searcher.Get
+            For Each wmi As ManagementObject In searcher.Get
                 ' Defaults are reset for each drive so that a removable drive with no media, whose
                 ' Size and FreeSpace are null, still gets numeric text for CLng and is saved as
                 ' "Unknown" with 0 sizes.
                 objLD.Name = "Unknown" : objLD.Size = "0" : objLD.FreeSpace = "0"
-                If Not IsNothing(i("Name")) Then
-                    objLD.Name = Clean(i("Name").ToString)
+                If Not IsNothing(wmi("Name")) Then
+                    objLD.Name = Clean(wmi("Name").ToString)
                 End If
-                If Not IsNothing(i("Size")) Then
-                    objLD.Size = i("Size").ToString
+                If Not IsNothing(wmi("Size")) Then
+                    objLD.Size = wmi("Size").ToString
                 End If
-                If Not IsNothing(i("FreeSpace")) Then
-                    objLD.FreeSpace = i("FreeSpace").ToString
+                If Not IsNothing(wmi("FreeSpace")) Then
+                    objLD.FreeSpace = wmi("FreeSpace").ToString
                 End If
                 ' Unlike the other scans, the audit lines are written before the save, so a drive
                 ' is logged even when SaveLogicalDisk throws.
