@@ -562,7 +562,7 @@ Partial Public Class versaAssetsClient
             Dim reg As Regex = New Regex(pattern)
             Dim mat As Match
 
-            '3. check if the components are only number and can be cast to integer
+            'check if the components are only number and can be cast to integer
             For i = 0 To 3
                 mat = reg.Match(ipinSTART(i))
                 If mat.Success = False Then
