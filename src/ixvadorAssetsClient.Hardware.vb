@@ -308,7 +308,7 @@ Partial Public Class versaAssetsClient
             ' only.
             Dim sql As String = "SELECT * FROM Win32_NetworkAdapterConfiguration WHERE IPEnabled = True"
 
-            Dim objN As New NetworkDetails
+            Dim objN As NetworkDetails
             Dim counter As Integer = 1
 
             Dim searcher As ManagementObjectSearcher = ManagementObjectSearchWithNotification(scope, sql)
